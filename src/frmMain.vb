@@ -407,8 +407,8 @@ Public Class frmMain
             ' manual start.
             btnGo.PerformClick()
         Else
-            Me.Visible = True
             Me.WindowState = FormWindowState.Normal
+            Me.Visible = True
         End If
         ' Set after the first show, so Resize during startup does not change btnGo.
         FirstDispFlg = True
