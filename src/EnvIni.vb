@@ -44,7 +44,6 @@ Module EnvIni
     Public ScrSaveFile As String
 
     Private Const PassKey As String = "ScreenSaverLockSchduler"
-    Private Const DesktopKey As String = "HKEY_CURRENT_USER\Control Panel\Desktop"
     Private ReadOnly ExePath As String = Reflection.Assembly.GetExecutingAssembly().Location
     Private ReadOnly IniFile As String = IO.Path.ChangeExtension(ExePath, ".ini")
 
@@ -134,10 +133,14 @@ Module EnvIni
     '現在のスクリーンセーバーの設定を取得する
     '------------------------------------------------------------------------------
     Public Sub GetSCRini()
-        ScrActive = CInt(Microsoft.Win32.Registry.GetValue(DesktopKey, "ScreenSaveActive", 0))
-        ScrIsSecure = CInt(Microsoft.Win32.Registry.GetValue(DesktopKey, "ScreenSaverIsSecure", 0))
-        ScrTimeout = CInt(Microsoft.Win32.Registry.GetValue(DesktopKey, "ScreenSaveTimeOut", 0)) \ 60
-        ScrSaveFile = CStr(Microsoft.Win32.Registry.GetValue(DesktopKey, "SCRNSAVE.EXE", ""))
+        'キーは毎回閉じる（Monoは閉じたキーを次に開く時に読み直す）
+        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop")
+            Dim GetVal = Function(n As String) If(k Is Nothing, Nothing, k.GetValue(n))
+            ScrActive = CInt(GetVal("ScreenSaveActive"))
+            ScrIsSecure = CInt(GetVal("ScreenSaverIsSecure"))
+            ScrTimeout = CInt(GetVal("ScreenSaveTimeOut")) \ 60
+            ScrSaveFile = CStr(GetVal("SCRNSAVE.EXE"))
+        End Using
     End Sub
 
     '------------------------------------------------------------------------------

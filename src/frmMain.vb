@@ -123,6 +123,8 @@ Public Class frmMain
             End If
         End If
         Me.Visible = True
+        ' Set again: under Mono, showing the minimized form raises a Resize that clears it.
+        NotifyClickFlg = True
         Me.WindowState = FormWindowState.Normal
         NotifyIcon1.Visible = False
         DowntimeFlg1 = False
@@ -403,12 +405,15 @@ Public Class frmMain
 
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         If Sys.startup = 1 Then
-            ' Starting through the button applies the same save, lock and minimize steps as a
-            ' manual start.
-            btnGo.PerformClick()
+            ' Starting through the button's handler applies the same save, lock and minimize steps
+            ' as a manual start. PerformClick would do nothing here, as the minimized form is hidden.
+            btnGo_Click(btnGo, EventArgs.Empty)
         Else
+            ' Restored before it is made visible: under Mono, making it visible raises Shown again.
             Me.WindowState = FormWindowState.Normal
             Me.Visible = True
+            ' Under Mono the window manager's restore arrives as a later Resize; handle it here.
+            Application.DoEvents()
         End If
         ' Set after the first show, so Resize during startup does not change btnGo.
         FirstDispFlg = True
