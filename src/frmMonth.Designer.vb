@@ -54,6 +54,7 @@ Partial Class frmMonth
         Me.colPat.HeaderText = "動作パターン"
         Me.colPat.Items.AddRange(New Object() {"曜日別", "パターン（１）", "パターン（２）", "パターン（３）"})
         Me.colPat.Name = "colPat"
+        Me.colPat.ReadOnly = True
         Me.colPat.Width = 140
         '
         'OK_Button
@@ -90,7 +91,7 @@ Partial Class frmMonth
         Me.MinimizeBox = False
         Me.Name = "frmMonth"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "日付別パターン割当"
         CType(Me.dgvMonth, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

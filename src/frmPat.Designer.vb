@@ -70,6 +70,7 @@ Partial Class frmPat
         Me.colWait.HeaderText = "待ち時間"
         Me.colWait.Items.AddRange(New Object() {"待ち時間１", "待ち時間２", "待ち時間３"})
         Me.colWait.Name = "colWait"
+        Me.colWait.ReadOnly = True
         '
         'Label1
         '
@@ -172,7 +173,7 @@ Partial Class frmPat
         Me.MinimizeBox = False
         Me.Name = "frmPat"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "動作パターン設定"
         CType(Me.dgvPat, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudT1, System.ComponentModel.ISupportInitialize).EndInit()

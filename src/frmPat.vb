@@ -29,4 +29,13 @@ Public Class frmPat
         Me.Close()
     End Sub
 
+    '待ち時間はクリックするごとに次の選択肢に切り替える
+    Private Sub dgvPat_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPat.CellClick
+        If e.RowIndex >= 0 And e.ColumnIndex = 2 Then
+            With dgvPat.Rows(e.RowIndex).Cells(2)
+                .Value = colWait.Items((colWait.Items.IndexOf(.Value) + 1) Mod colWait.Items.Count)
+            End With
+        End If
+    End Sub
+
 End Class

@@ -54,6 +54,7 @@ Partial Class frmWeek
         Me.colPat.HeaderText = "動作パターン"
         Me.colPat.Items.AddRange(New Object() {"パターン（１）", "パターン（２）", "パターン（３）"})
         Me.colPat.Name = "colPat"
+        Me.colPat.ReadOnly = True
         Me.colPat.Width = 140
         '
         'OK_Button

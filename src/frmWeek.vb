@@ -18,4 +18,13 @@ Public Class frmWeek
         Me.Close()
     End Sub
 
+    '動作パターンはクリックするごとに次の選択肢に切り替える
+    Private Sub dgvWeek_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvWeek.CellClick
+        If e.RowIndex >= 0 And e.ColumnIndex = 1 Then
+            With dgvWeek.Rows(e.RowIndex).Cells(1)
+                .Value = colPat.Items((colPat.Items.IndexOf(.Value) + 1) Mod colPat.Items.Count)
+            End With
+        End If
+    End Sub
+
 End Class
