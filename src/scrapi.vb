@@ -19,7 +19,9 @@ Module scrapi
     Private Const SPIF_SENDWININICHANGE As Short = &H2S
     Private Const SPIF_SENDCHANGE As Short = SPIF_SENDWININICHANGE
 
-    Public Declare Function FindWindow Lib "USER32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    ' Both names are passed as plain LPStr: Mono's copy-back of a Declare's ByVal String fails on
+    ' Nothing (vbNullString) and on Japanese text.
+    Public Declare Function FindWindow Lib "USER32" Alias "FindWindowA" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpClassName As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
 
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 

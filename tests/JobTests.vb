@@ -266,7 +266,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Schedule_FirstTickAppliesTheSlot_ThenStaysQuiet()
+    Public Sub Schedule_FirstTickAppliesTheSlot_ThenStaysQuiet_LockGoesThroughTheControlPanel()
         ' The desktop as Mono's registry keeps it: a screen saver chosen, off, no lock.
         Dim values As String = Environment.GetEnvironmentVariable("HOME") & "/.mono/registry/CurrentUser/control panel/desktop/values.xml"
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(values))
@@ -285,6 +285,13 @@ Public Class JobTests
         Dim written As Date = IO.File.GetLastWriteTime(values)
         Pump(2.5, Function() False)
         Assert.Equal(written, IO.File.GetLastWriteTime(values))
+
+        ' A slot with the lock on goes through the control panel, then sets the wait again.
+        For i As Integer = 1 To 48
+            Scr(0).pat(i).lock = 1
+        Next
+        Pump(10, Function() IO.File.GetLastWriteTime(values) <> written)
+        Assert.NotEqual(written, IO.File.GetLastWriteTime(values))
     End Sub
 
     <Fact>
