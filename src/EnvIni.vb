@@ -94,7 +94,7 @@ Module EnvIni
             ini.Add("[Sys]")
             ini.Add("startup=" & Sys.startup)
             ini.Add("usertp=" & Sys.usertp)
-            ini.Add("pass=" & IIf(Sys.pass = "", "", EncryptString(Sys.pass, PassKey)))
+            ini.Add("pass=" & If(Sys.pass = "", "", EncryptString(Sys.pass, PassKey)))
             ini.Add("JikkoTp=" & Sys.JikkoTp)
             ini.Add("t1=" & Sys.t1)
             ini.Add("t2=" & Sys.t2)
