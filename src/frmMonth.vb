@@ -12,7 +12,6 @@ Public Class frmMonth
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        dgvMonth.EndEdit()
         For d As Integer = 1 To 31
             MonthlyPattern(0).dd(d) = colPat.Items.IndexOf(dgvMonth.Rows(d - 1).Cells(1).Value)
         Next

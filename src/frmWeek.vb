@@ -11,7 +11,6 @@ Public Class frmWeek
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        dgvWeek.EndEdit()
         For w As Integer = 0 To 6
             WeeklyPattern(w) = colPat.Items.IndexOf(dgvWeek.Rows(w).Cells(1).Value)
         Next
