@@ -173,6 +173,8 @@ Public Class frmMain
 
             ButtonSetting(1) '設定無効
             Me.WindowState = FormWindowState.Minimized
+            ' The run type or its assignment may have changed since the last run the same day.
+            GetJikkoPattern()
             'タイマー開始
             Timer1.Enabled = True
 
@@ -305,7 +307,7 @@ Public Class frmMain
         'ロック設定タイマー1000ms
         Static DowntimeFlg1 As Boolean = False
         ' Starts as the default Date, so the first tick always loads a pattern. After that it
-        ' reloads only when the day changes.
+        ' reloads when the day changes; Run also loads it.
         Static PastToday As Date    '処理日記録
         If DowntimeFlg1 Then Exit Sub
         DowntimeFlg1 = True

@@ -61,6 +61,7 @@ Module scrapi
         Dim t As String
         Dim ret As Integer
         Dim hw As Integer
+        Dim lmt As Date
         ' This is read before the control panel opens, so a saver that was already running can
         ' be started again after the keystrokes are sent.
         crj = CheckScreenSaverRunning()
@@ -68,24 +69,29 @@ Module scrapi
         s = "%w" & sec.ToString
         ' コントロールパネルの起動画面を開く
         ret = Shell("control.exe desk.cpl ,1", AppWinStyle.NormalFocus)
+        lmt = Now.AddSeconds(10)
 
         If osInfo.WinOS.Vs >= 6 Then
             ''windows 2008 対応
             t = "%r{ENTER}" ''Windows vista
 
-            ' This spins with no pause and no limit until a window with exactly this title
-            ' exists, so the keystrokes are sent only once the dialog is open.
-            Do While hw = 0
+            ' This polls for up to ten seconds until a window with exactly this title exists, so
+            ' the keystrokes are sent only once the dialog is open.
+            Do While hw = 0 And Now < lmt
                 hw = FindWindow(vbNullString, "スクリーン セーバーの設定")
+                Sleep(100)
             Loop
         Else
             ''NT 2000 XP
             t = "%p{ENTER}"
 
-            Do While hw = 0
+            Do While hw = 0 And Now < lmt
                 hw = FindWindow(vbNullString, "画面のプロパティ")
+                Sleep(100)
             Loop
         End If
+        ' The dialog did not open: no keys are sent.
+        If hw = 0 Then Exit Sub
 
         SendKeys.SendWait(s & t)
         If crj = True Then StartScreenSaver(frmMain.Handle)
@@ -101,29 +107,34 @@ Module scrapi
         Dim dm1 As String
         Dim ret As Integer
         Dim hw As Integer
+        Dim lmt As Date
         crj = CheckScreenSaverRunning()
         ' Alt+S and then the Down arrow are sent before the Alt+W entry.
         t = "%s{DOWN}"
         s = "%w" & sec.ToString
         ' コントロールパネルの起動画面を開く
         ret = Shell("control.exe desk.cpl ,1", AppWinStyle.NormalFocus)
+        lmt = Now.AddSeconds(10)
 
         If osInfo.WinOS.Vs >= 6 Then
             dm1 = "%r{ENTER}"
 
-            Do While hw = 0
+            Do While hw = 0 And Now < lmt
                 hw = FindWindow(vbNullString, "スクリーン セーバーの設定")
+                Sleep(100)
             Loop
 
         Else
             ''XP
             dm1 = "%p{ENTER}"
 
-            Do While hw = 0
+            Do While hw = 0 And Now < lmt
                 hw = FindWindow(vbNullString, "画面のプロパティ")
+                Sleep(100)
             Loop
 
         End If
+        If hw = 0 Then Exit Sub
         ' When md is 1 the keys end with the version-specific Alt chord; any other value ends
         ' them with a plain Enter.
         If md = 1 Then
@@ -160,9 +171,10 @@ Module scrapi
         Dim pt As POINTAPI
         If tp = 0 Then
             GetCursorPos(pt)
-            ' A one-pixel diagonal move counts as user input and restarts the idle timer. Each
-            ' call moves the cursor one pixel further.
+            ' A one-pixel diagonal move and back counts as user input and restarts the idle
+            ' timer, and leaves the cursor where it was.
             SetCursorPos(pt.x + 1, pt.y + 1)
+            SetCursorPos(pt.x, pt.y)
         Else
             ' Send queues Escape to the active window and returns without waiting for it to be
             ' processed.

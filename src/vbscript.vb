@@ -164,29 +164,31 @@ Module vbscript
         '' the shortcut defines the path of the file associated with the shortcut, so the TargetPath must be set.
 
         Dim objShell As Object
-        Dim objLink As Object
+        Dim objLink As Object = Nothing
 
         ' This is late-bound, so it needs Windows Script Host registered on the machine.
         objShell = CreateObject("WScript.Shell")
 
-        ''an object can be created using the CreateShortcut property of the WshShell object
-        objLink = objShell.CreateShortcut(sPath)
+        Try
+            ''an object can be created using the CreateShortcut property of the WshShell object
+            objLink = objShell.CreateShortcut(sPath)
 
-        ' sPath needs a .lnk extension for CreateShortcut to accept it, and the file is
-        ' written only when Save runs.
-        With objLink
-            ''sets the path to the file associated with the shortcut
-            .TargetPath = tPath
+            ' sPath needs a .lnk extension for CreateShortcut to accept it, and the file is
+            ' written only when Save runs.
+            With objLink
+                ''sets the path to the file associated with the shortcut
+                .TargetPath = tPath
 
-            ''saves the shortcut in the specified location
-            .Save()
-        End With
+                ''saves the shortcut in the specified location
+                .Save()
+            End With
 
-
-        ''Releases the COM object.
-        KillComObject(objLink)
-        ' The link is released before the shell object that created it.
-        KillComObject(objShell)
+        Finally
+            ''Releases the COM object.
+            KillComObject(objLink)
+            ' The link is released before the shell object that created it.
+            KillComObject(objShell)
+        End Try
 
     End Sub
     ''解放するサブルーチンCOM Objectのロックを解除します。

@@ -292,6 +292,14 @@ Public Class JobTests
         Next
         Pump(10, Function() IO.File.GetLastWriteTime(values) <> written)
         Assert.NotEqual(written, IO.File.GetLastWriteTime(values))
+
+        ' Stopped, given the weekday schedule and run again the same day: today's pattern follows it.
+        CallPrivate(f, "btnGo_Click", f.btnGo, EventArgs.Empty)
+        f.rbTp2.Checked = True
+        WeeklyPattern(Weekday(Today) - 1) = 2
+        CallPrivate(f, "btnGo_Click", f.btnGo, EventArgs.Empty)
+        Pump(1.5, Function() False)
+        Assert.Same(Scr(2).pat, UseScr.pat)
     End Sub
 
     <Fact>
