@@ -107,18 +107,18 @@ Public Class frmMain
     '------------------------------------------------------------------------------
     Private Sub NotifyIcon1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon1.Click
         '多重実行の防止
-        Static DowntimeFlg1 As Boolean = False
+        Static BusyFlg As Boolean = False
 
-        If DowntimeFlg1 Then Exit Sub
+        If BusyFlg Then Exit Sub
         NotifyClickFlg = True   'Notifyアイコンから表示
         'パスワードがあれば入力求める
-        DowntimeFlg1 = True
+        BusyFlg = True
         If Sys.pass <> "" Then
             frmPass.ShowDialog()
             frmPass.Dispose()
             ' フォームが強制終了されていたら強制終了する
             If ForceEnd Then
-                DowntimeFlg1 = False
+                BusyFlg = False
                 Exit Sub
             End If
         End If
@@ -127,7 +127,7 @@ Public Class frmMain
         NotifyClickFlg = True
         Me.WindowState = FormWindowState.Normal
         NotifyIcon1.Visible = False
-        DowntimeFlg1 = False
+        BusyFlg = False
     End Sub
 
     '----------------------------------------------------------------------------
@@ -305,12 +305,12 @@ Public Class frmMain
     End Sub
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         'ロック設定タイマー1000ms
-        Static DowntimeFlg1 As Boolean = False
+        Static BusyFlg As Boolean = False
         ' Starts as the default Date, so the first tick always loads a pattern. After that it
         ' reloads when the day changes; Run also loads it.
         Static PastToday As Date    '処理日記録
-        If DowntimeFlg1 Then Exit Sub
-        DowntimeFlg1 = True
+        If BusyFlg Then Exit Sub
+        BusyFlg = True
         Dim SetTimeoutValue As Integer
         '日がかわった時のみ使用するパターンを取得する
         If Today <> PastToday Then
@@ -365,7 +365,7 @@ Public Class frmMain
 
         ' Updated after the check so the day change above is seen exactly once.
         PastToday = Today  '記録更新
-        DowntimeFlg1 = False
+        BusyFlg = False
     End Sub
 
 
