@@ -38,9 +38,9 @@ Public Class frmMain
         Timer1.Enabled = False
         EnvInit(0)
 
-        CheckBox1.Checked = CBool(IIf(Sys.startup = 1, True, False))
+        CheckBox1.Checked = (Sys.startup = 1)
         ' The password box is ticked whenever a password is stored.
-        CheckBox2.Checked = CBool(IIf(Sys.pass = "", False, True))
+        CheckBox2.Checked = (Sys.pass <> "")
         Select Case Sys.JikkoTp
             Case 0
                 rbTp1.Checked = True
@@ -210,8 +210,8 @@ Public Class frmMain
         'スタートアップ登録
         CheckBox1.Enabled = flg
         If CheckBox1.Enabled Then
-            rbU1.Enabled = CBool(IIf(CheckBox1.Checked, True, False))
-            rbU2.Enabled = CBool(IIf(CheckBox1.Checked, True, False))
+            rbU1.Enabled = CheckBox1.Checked
+            rbU2.Enabled = CheckBox1.Checked
         Else
             rbU1.Enabled = False
             rbU2.Enabled = False
@@ -220,8 +220,8 @@ Public Class frmMain
         'パスワード保護
         CheckBox2.Enabled = flg
         If CheckBox2.Enabled Then
-            TextBox1.Enabled = CBool(IIf(CheckBox2.Checked, True, False))
-            lbPass.Enabled = CBool(IIf(CheckBox2.Checked, True, False))
+            TextBox1.Enabled = CheckBox2.Checked
+            lbPass.Enabled = CheckBox2.Checked
         Else
             TextBox1.Enabled = False
             lbPass.Enabled = False
@@ -236,13 +236,13 @@ Public Class frmMain
     End Sub
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
-        rbU1.Enabled = CBool(IIf(CheckBox1.Checked, True, False))
-        rbU2.Enabled = CBool(IIf(CheckBox1.Checked, True, False))
+        rbU1.Enabled = CheckBox1.Checked
+        rbU2.Enabled = CheckBox1.Checked
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
-        TextBox1.Enabled = CBool(IIf(CheckBox2.Checked, True, False))
-        lbPass.Enabled = CBool(IIf(CheckBox2.Checked, True, False))
+        TextBox1.Enabled = CheckBox2.Checked
+        lbPass.Enabled = CheckBox2.Checked
         If CheckBox2.Checked Then
             If TextBox1.Text = "" Then
                 TextBox1.Focus()

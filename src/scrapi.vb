@@ -158,7 +158,7 @@ Module scrapi
         Dim bScrSaverRun As Integer
         bRet = SystemParametersInfo(SPI_GETSCREENSAVERRUNNING, 0, bScrSaverRun, 0)
         ' Any nonzero value written by the API counts as running.
-        CheckScreenSaverRunning = IIf(bScrSaverRun <> 0, True, False)
+        CheckScreenSaverRunning = (bScrSaverRun <> 0)
     End Function
 
     Structure POINTAPI
