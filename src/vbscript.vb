@@ -146,7 +146,7 @@ Module vbscript
             Case "ALLUSERSSTARTUP"
                 csidl = CSIDL_COMMON_STARTUP
         End Select
-        ret = SHGetFolderPath(0, csidl, 0, 0, cfpth)
+        ret = SHGetFolderPath(0, csidl, 0, SHGFP_TYPE_CURRENT, cfpth)
         ' This keeps the text before the first null character. If the buffer holds no null,
         ' InStr gives 0 and Left receives -1, which throws.
         GetSpecialfolder = Left(cfpth, InStr(cfpth, Chr(0)) - 1)
