@@ -56,7 +56,7 @@ Module scrapi
     End Sub
 
     Public Sub SetScreenSaverSecure(ByVal sec As Integer)
-        Dim crj As Boolean
+        Dim wasRunning As Boolean
         Dim s As String
         Dim t As String
         Dim ret As Integer
@@ -64,7 +64,7 @@ Module scrapi
         Dim lmt As Date
         ' This is read before the control panel opens, so a saver that was already running can
         ' be started again after the keystrokes are sent.
-        crj = CheckScreenSaverRunning()
+        wasRunning = CheckScreenSaverRunning()
         ' This is Alt+W followed by the digits of sec, typed into the dialog.
         s = "%w" & sec.ToString
         ' コントロールパネルの起動画面を開く
@@ -94,21 +94,21 @@ Module scrapi
         If hw = 0 Then Exit Sub
 
         SendKeys.SendWait(s & t)
-        If crj = True Then StartScreenSaver(frmMain.Handle)
+        If wasRunning = True Then StartScreenSaver(frmMain.Handle)
         ' This blocks the calling thread for five seconds after the keys are sent.
         Sleep(5000)
     End Sub
 
 
     Public Sub SetScreenSaverSecure2(ByVal sec As Integer, ByVal md As Integer)
-        Dim crj As Boolean
+        Dim wasRunning As Boolean
         Dim t As String
         Dim s As String
-        Dim dm1 As String
+        Dim lockKeys As String
         Dim ret As Integer
         Dim hw As Integer
         Dim lmt As Date
-        crj = CheckScreenSaverRunning()
+        wasRunning = CheckScreenSaverRunning()
         ' Alt+S and then the Down arrow are sent before the Alt+W entry.
         t = "%s{DOWN}"
         s = "%w" & sec.ToString
@@ -117,7 +117,7 @@ Module scrapi
         lmt = Now.AddSeconds(10)
 
         If osInfo.WinOS.Vs >= 6 Then
-            dm1 = "%r{ENTER}"
+            lockKeys = "%r{ENTER}"
 
             Do While hw = 0 And Now < lmt
                 hw = FindWindow(vbNullString, "スクリーン セーバーの設定")
@@ -126,7 +126,7 @@ Module scrapi
 
         Else
             ''XP
-            dm1 = "%p{ENTER}"
+            lockKeys = "%p{ENTER}"
 
             Do While hw = 0 And Now < lmt
                 hw = FindWindow(vbNullString, "画面のプロパティ")
@@ -138,12 +138,12 @@ Module scrapi
         ' When md is 1 the keys end with the version-specific Alt chord; any other value ends
         ' them with a plain Enter.
         If md = 1 Then
-            SendKeys.SendWait(t & s & dm1)
+            SendKeys.SendWait(t & s & lockKeys)
         Else
             SendKeys.SendWait(t & s & "{ENTER}")
         End If
 
-        If crj = True Then StartScreenSaver(frmMain.Handle)
+        If wasRunning = True Then StartScreenSaver(frmMain.Handle)
         Sleep(5000)
     End Sub
 
